@@ -1,0 +1,56 @@
+Partial Class MBS_SK
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents MSIConnect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MSIDisconnect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MSIHilfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FensterImmerImVordergrundToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FensterVorMBSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents AutomVerbindungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents w_name As System.Windows.Forms.ColumnHeader
+    Friend WithEvents w_zustand As System.Windows.Forms.ColumnHeader
+    Friend WithEvents rfw As System.Windows.Forms.ColumnHeader
+    Friend WithEvents rfw_zustand As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Liste_Speichern1 As System.Windows.Forms.Button
+    Friend WithEvents Liste_Neu_Laden1 As System.Windows.Forms.Button
+    Friend WithEvents Eintrag_delete2 As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Eintrag_aendern1 As System.Windows.Forms.Button
+    Friend WithEvents List_delete As System.Windows.Forms.Button
+    Friend WithEvents All_Soll_Setzen As System.Windows.Forms.Button
+    Friend WithEvents All_RFW_Setzen As System.Windows.Forms.Button
+    Friend WithEvents OptionenToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RFWToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StreckenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Streckenfenster As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents AllgemeinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Neue_strecke_erstellen As System.Windows.Forms.Button
+    Friend WithEvents Strecken_laden As System.Windows.Forms.Button
+    Friend WithEvents Strecken_Speichern As System.Windows.Forms.Button
+    Friend WithEvents Strecken_Löschen As System.Windows.Forms.Button
+    Friend WithEvents Strecken_Edit As System.Windows.Forms.Button
+    Friend WithEvents Alle_strecken_Stoppen As System.Windows.Forms.Button
+    Friend WithEvents Alle_strecken_Starten As System.Windows.Forms.Button
+    Friend WithEvents Strte_Strecke As System.Windows.Forms.Button
+    Friend WithEvents Stoppe_Strecke As System.Windows.Forms.Button
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents S_Name As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Neu_einlesen_lok_kamera As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents kameraauswahl As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Setze_Lok_Tempo As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+End Class
