@@ -23,12 +23,12 @@ Partial Public Class MBS_SK
     ''' Recorded runs, indexed like weichen1. Alle_schienen_zeit holds the stopwatch time for the
     ''' track name in the same cell of Alle_schienen1.
     ''' </summary>
-    Dim Alle_schienen1(50, 1000) As String
-    Dim Alle_schienen_zeit(50, 1000) As Integer
+    Public Alle_schienen1(50, 1000) As String
+    Public Alle_schienen_zeit(50, 1000) As Integer
 
     Dim stopuhr_zeit As Integer = 0
 
-    Dim form4_info4_form As Boolean = False
+    Public form4_info4_form As Boolean = False
 
     Dim fahrspureinlesem As Boolean = False
     Dim fahrnummmer As Integer = 0
@@ -39,9 +39,9 @@ Partial Public Class MBS_SK
     ''' </summary>
     Dim weichen_next(100) As Integer
 
-    Dim text_Author As String = "Max Muster"
-    Dim Text_email As String = "https://www.3d-modellbahn.de/user/beispiel"
-    Dim Text_forum As String = "https://www.3d-modellbahn.de/forum/thema/8337"
+    Public text_Author As String = "Max Muster"
+    Public Text_email As String = "https://www.3d-modellbahn.de/user/beispiel"
+    Public Text_forum As String = "https://www.3d-modellbahn.de/forum/thema/8337"
 
     Dim versionsnummer As String = "0.921"
 
@@ -65,7 +65,7 @@ Partial Public Class MBS_SK
     Dim weichbearbeit As Boolean = True
 
     Dim tastaturlok_tempo As Double = 0
-    Dim msgb_df As Integer = 0
+    Public msgb_df As Integer = 0
 
     Public Sub New()
         InitializeComponent()
@@ -117,8 +117,8 @@ Partial Public Class MBS_SK
             System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE")
         End If
         If EnglischToolStripMenuItem.Checked Then
-            System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-EN")
-            System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-EN")
+            System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
+            System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
         End If
         make_Sprache()
 

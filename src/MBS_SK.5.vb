@@ -203,8 +203,8 @@ Partial Public Class MBS_SK
     Private Sub EnglischToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnglischToolStripMenuItem.Click
         EnglischToolStripMenuItem.Checked = True
         DeutschToolStripMenuItem.Checked = False
-        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-EN")
-        Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-EN")
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+        Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
         cAktiveRegion = CType(CultureInfo.CurrentCulture.Clone(), CultureInfo)
         cAktiveRegion.NumberFormat.NumberDecimalSeparator = "."
         Thread.CurrentThread.CurrentCulture = cAktiveRegion

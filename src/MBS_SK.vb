@@ -6,12 +6,6 @@ Partial Public Class MBS_SK
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The type characters fix the types: $ is String, % is Integer and # is Double. Arrays
-    ''' declared without bounds, such as textl2zute$(), stay Nothing until a ReDim sizes them, so
-    ''' indexing them earlier throws.
-    ''' </summary>
-    Private textl$, textl2zute$()
-    ''' <summary>
     ''' A StreamWriter buffers its output. Text reaches the file only on Flush, Close or Dispose,
     ''' and the file stays open until then.
     ''' </summary>
@@ -21,41 +15,20 @@ Partial Public Class MBS_SK
     ''' same file through the writer.
     ''' </summary>
     Private reader As StreamReader
-    ''' <summary>
-    ''' These two-dimensional arrays are Nothing until ReDim gives both bounds. ReDim Preserve can
-    ''' change only the last dimension, so growing the first one discards the contents.
-    ''' </summary>
-    Private weichen1$(,), stellung1$(,)
-    ''' <summary>
-    ''' These arrays are public and can be replaced or resized from outside this form, so code here
-    ''' should not cache their bounds across calls.
-    ''' </summary>
-    Public Alle_schienen1$(,), Alle_schienen_zeit%(,)
     Public name1_selekt$
-    Private stopuhr_zeit%
 
     'Form2
 
     'form4
-    Private fahrnummmer%, gestartete_streckenlok$()
-    ''' <summary>
-    ''' This array, like gestartete_streckenlok$(), is unsized until a ReDim.
-    ''' </summary>
-    Private weichen_next%()
-    Public text_Author$, Text_email$, text_Version$, Text_plugin_name$, Text_forum$
-
-
-    Public versionsnummer$
 
     Private lok_tempo#
     Private anlagenr$
 
-    Private listviewdatei$, listviewdatei2$
-    Private posix%, posiy%
+    Private listviewdatei$
 
     Private weiche_umst_joypad As Integer
 
-    Private f_transparenz#
+    Private f_transparenz# = 1
 
     Private autoscrollx As Integer
     Private autoscrolly As Integer
@@ -68,12 +41,6 @@ Partial Public Class MBS_SK
     Public cAktiveRegion As CultureInfo
 
 
-    ''' <summary>
-    ''' With no As clause this property is typed Object, so readers must convert its value.
-    ''' </summary>
-    Public Property LayoutKind
-    Private tastaturlok_tempo#
-    Public msgb_df%
 
     Private components As System.ComponentModel.IContainer
 
@@ -97,4 +64,14 @@ Partial Public Class MBS_SK
     ''' positions should be read only after a zero return. Joystick IDs start at 0.
     ''' </summary>
     Declare Function joyGetPos Lib "winmm.dll" (ByVal uJoyID As Integer, ByRef pji As JOYINFO) As Integer
+
+    ''' <summary>
+    ''' winmm's joystick record: three axis positions and the pressed buttons.
+    ''' </summary>
+    Structure JOYINFO
+        Public dwXpos As Integer
+        Public dwYpos As Integer
+        Public dwZpos As Integer
+        Public wButtons As Integer
+    End Structure
 End Class
