@@ -645,6 +645,7 @@ Partial Public Class MBS_SK
                 lok_startgeschwindigkeit = ListView2.Items(index).SubItems(2).Text
                 Send_Command("371;" & startlok & ";1;" & lok_startgeschwindigkeit)
             End If
+            gestartete_streckenlok(index) = startlok
             Me.Width = 1325
             descrip = ListView2.Items(index).SubItems(3).Text
             posik2 = InStr(descrip, ",")

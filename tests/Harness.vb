@@ -12,6 +12,8 @@ Public Class Harness
     Public ReadOnly Host As Host
     Public ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "velsadex-" & Guid.NewGuid().ToString("N"))
     Public Form As MBS_SK
+    ''' <summary>The turnout list as the start filled it, name=state.</summary>
+    Public ReadOnly StartTurnouts As String()
 
     Public Sub New()
         Directory.CreateDirectory(DataDir)
@@ -19,6 +21,7 @@ Public Class Harness
         Host.Log = TextWriter.Null
         Host.Start()
         Form = StartForm("de-DE", DataDir)
+        StartTurnouts = Rows(Function() Form.ListView1).Select(Function(r) r.Split("|"c)(0) & "=" & r.Split("|"c)(1)).ToArray()
     End Sub
 
     ''' <summary>Starts the program's main form on a new UI thread, as My.Application would.</summary>
@@ -53,6 +56,14 @@ Public Class Harness
         Form.BeginInvoke(New Action(Sub() CallByName(item(), "PerformClick", CallType.Method)))
     End Sub
 
+    ''' <summary>Moves the speed slider as a person drags it.</summary>
+    Public Sub Slide(speed As Integer)
+        Run(Sub()
+                Form.TrackBar1.Value = speed
+                GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form.TrackBar1, {EventArgs.Empty})
+            End Sub)
+    End Sub
+
     Public Shared Sub WaitFor(condition As Func(Of Boolean), what As String)
         Dim until As Date = Now.AddSeconds(20)
         Do Until condition()
@@ -61,39 +72,56 @@ Public Class Harness
         Loop
     End Sub
 
-    ''' <summary>Answers the open msgbox2 with Ja (6), Nein (7) or the third choice, and returns its question.</summary>
-    Public Function Answer(reply As Integer) As String
-        WaitFor(Function() Run(Function() Global.VELSADEX.My.MyProject.Forms.msgbox2.Visible), "msgbox2")
-        Return Run(Function()
-                       Dim box = Global.VELSADEX.My.MyProject.Forms.msgbox2
-                       Dim question As String = box.Label1.Text
-                       Select Case reply
-                           Case 6 : box.Button2.PerformClick()
-                           Case 7 : box.Button3.PerformClick()
-                           Case Else : box.Button1.PerformClick()
-                       End Select
-                       Return question
-                   End Function)
-    End Function
-
-    ''' <summary>Types text into the open InputBox and presses OK (Nothing presses Cancel).</summary>
-    Public Sub Type(text As String)
+    ''' <summary>The first visible window of that type name, on whichever UI thread it runs.</summary>
+    Public Shared Function OpenWindow(typeName As String) As Form
         Dim box As Form = Nothing
         WaitFor(Function()
-                    box = Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso Controls(f).OfType(Of TextBox)().Any()))
+                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = typeName)
+                    Return box IsNot Nothing
+                End Function, typeName)
+        Return box
+    End Function
+
+    ''' <summary>Answers the open msgbox2 with Ja (6), Nein (7) or the third choice, and returns its question.</summary>
+    Public Shared Function Answer(reply As Integer) As String
+        Dim box = CType(OpenWindow("msgbox2"), msgbox2)
+        Return CStr(box.Invoke(New Func(Of String)(
+            Function()
+                Dim question As String = box.Label1.Text
+                Select Case reply
+                    Case 6 : box.Button2.PerformClick()
+                    Case 7 : box.Button3.PerformClick()
+                    Case Else : box.Button1.PerformClick()
+                End Select
+                Return question
+            End Function)))
+    End Function
+
+    ''' <summary>Types text into the open InputBox and presses OK.</summary>
+    Public Shared Sub Type(text As String)
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Assembly IsNot GetType(MBS_SK).Assembly AndAlso Controls(f).OfType(Of TextBox)().Any())
                     Return box IsNot Nothing
                 End Function, "the InputBox")
-        Run(Sub()
-                Dim buttons = Controls(box).OfType(Of Button)()
-                If text Is Nothing Then
-                    buttons.First(Function(b) b.Text.Contains("Cancel") OrElse b.Text.Contains("Abbrechen")).PerformClick()
-                Else
-                    Controls(box).OfType(Of TextBox)().First().Text = text
-                    buttons.First(Function(b) b.Text = "OK").PerformClick()
-                End If
-            End Sub)
-        WaitFor(Function() Not Run(Function() box.Visible), "the InputBox to close")
+        box.Invoke(New Action(
+            Sub()
+                Controls(box).OfType(Of TextBox)().First().Text = text
+                Controls(box).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+            End Sub))
+        WaitFor(Function() Not box.Visible, "the InputBox to close")
     End Sub
+
+    ''' <summary>Presses the OK button of an open dialog such as the colour dialog.</summary>
+    Public Shared Sub PressOK(box As Form)
+        box.Invoke(New Action(Sub() Controls(box).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()))
+    End Sub
+
+    ''' <summary>The columns of every row of a list, joined by "|".</summary>
+    Public Function Rows(list As Func(Of ListView)) As String()
+        Return Run(Function() list().Items.Cast(Of ListViewItem)().Select(
+            Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))).ToArray())
+    End Function
 
     Private Shared Iterator Function Controls(parent As Control) As IEnumerable(Of Control)
         For Each c As Control In parent.Controls
@@ -112,17 +140,20 @@ Public Class Harness
     End Function
 
     ''' <summary>
-    ''' Disconnects through the menu. Closing the event link makes the event thread show its
+    ''' Disconnects through the menu. Closing the event link can make the event thread show its
     ''' connection error box, which is then confirmed as a person would.
     ''' </summary>
     Public Sub Disconnect()
         Run(Sub() Form.MSIDisconnect.PerformClick())
-        Dim box As Form = Nothing
-        WaitFor(Function()
-                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                    Return box IsNot Nothing
-                End Function, "the event link's error box")
-        box.Invoke(New Action(AddressOf box.Close))
+        Dim until As Date = Now.AddSeconds(3)
+        Do While Now < until
+            Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+            If box IsNot Nothing Then
+                box.Invoke(New Action(AddressOf box.Close))
+                Exit Do
+            End If
+            Thread.Sleep(50)
+        Loop
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
