@@ -72,9 +72,10 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             g.DrawString(Format(y0, "0.#"), Font, Brushes.Black, 2, r.Bottom - 12)
             g.DrawString(Format(y1, "0.#"), Font, Brushes.Black, 2, r.Top)
             g.DrawString(area.AxisX.Title, Font, Brushes.Black, r.Left + r.Width \ 2 - 40, r.Bottom + 20)
-            Using f As New StringFormat(StringFormatFlags.DirectionVertical)
-                g.DrawString(area.AxisY.Title, Font, Brushes.Black, 20, r.Top + r.Height \ 2 - 40, f)
-            End Using
+            g.TranslateTransform(20, r.Top + r.Height \ 2 + 40)
+            g.RotateTransform(-90)
+            g.DrawString(area.AxisY.Title, Font, Brushes.Black, 0, 0)
+            g.ResetTransform()
             g.SetClip(r)
             For Each s As Series In Series
                 Dim last As PointF = Nothing, hasLast As Boolean = False
