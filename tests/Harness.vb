@@ -25,7 +25,7 @@ Public Class Harness
     End Sub
 
     ''' <summary>Starts the program's main form on a new UI thread, as My.Application would.</summary>
-    Public Shared Function StartForm(culture As String, dataDir As String) As MBS_SK
+    Private Shared Function StartForm(culture As String, dataDir As String) As MBS_SK
         Dim form As MBS_SK = Nothing
         Dim shown As New ManualResetEvent(False)
         Dim ui As New Thread(

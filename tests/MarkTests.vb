@@ -14,9 +14,7 @@ Public Class MarkTests
     End Sub
 
     Private Function Marks() As String()
-        SyncLock h.Host.Received
-            Return h.Host.Labels.Keys.OrderBy(Function(k) k).ToArray()
-        End SyncLock
+        Return h.Host.Labels.Keys.OrderBy(Function(k) k).ToArray()
     End Function
 
     <Fact>
