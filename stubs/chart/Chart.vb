@@ -81,7 +81,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Dim last As PointF = Nothing, hasLast As Boolean = False
                 Using pen As New Pen(s.Color, 2), brush As New SolidBrush(s.Color)
                     For Each p As DataPoint In s.Points
-                        Dim q As New PointF(CSng(area.AxisX.ValueToPixelPosition(p.XValue)), CSng(area.AxisY.ValueToPixelPosition(p.YValue)))
+                        Dim q As New PointF(CSng(r.Left + (p.XValue - x0) / (x1 - x0) * r.Width), CSng(r.Bottom - (p.YValue - y0) / (y1 - y0) * r.Height))
                         If s.ChartType = SeriesChartType.Line Then
                             If hasLast Then g.DrawLine(pen, last, q)
                         Else
@@ -179,13 +179,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim r As Rectangle = Area.Chart.PlotArea
             If IsX Then Return ScaleView.ViewMinimum + (position - r.Left) / r.Width * (ScaleView.ViewMaximum - ScaleView.ViewMinimum)
             Return ScaleView.ViewMinimum + (r.Bottom - position) / r.Height * (ScaleView.ViewMaximum - ScaleView.ViewMinimum)
-        End Function
-
-        Friend Function ValueToPixelPosition(value As Double) As Double
-            Dim r As Rectangle = Area.Chart.PlotArea
-            Dim part As Double = (value - ScaleView.ViewMinimum) / (ScaleView.ViewMaximum - ScaleView.ViewMinimum)
-            If IsX Then Return r.Left + part * r.Width
-            Return r.Bottom - part * r.Height
         End Function
     End Class
 
