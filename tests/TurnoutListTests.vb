@@ -80,6 +80,7 @@ Public Class TurnoutListTests
         h.Press(Function() h.Form.List_delete)
         Harness.Answer(6)
         Harness.WaitFor(Function() Not File.Exists(ListFile), "the file to go")
+        Harness.WaitFor(Function() h.Run(Function() h.Form.ListView1.Items.Count) = 4, "the list read from the host")
     End Sub
 
     <Fact>
