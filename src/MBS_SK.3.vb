@@ -573,6 +573,7 @@ Partial Public Class MBS_SK
             weichen_next(ausgewählte_strecke) = 0
         End If
         Timer4.Stop()
+        fahrspureinlesem = False ' die Aufnahme endet mit der Fahrt
         Strte_Strecke.BackColor = Color.Empty
         If FahrSpurAufnehmen.Checked = True Then
             Farhestrecke_einlesen_in_liste()
@@ -598,6 +599,7 @@ Partial Public Class MBS_SK
             Next
         End If
         Timer4.Stop()
+        fahrspureinlesem = False ' die Aufnahme endet mit der Fahrt
         Strte_Strecke.BackColor = Color.Empty
         If FahrSpurAufnehmen.Checked = True Then
             Farhestrecke_einlesen_in_liste()

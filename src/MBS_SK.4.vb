@@ -581,19 +581,12 @@ Partial Public Class MBS_SK
         ListView2.Items(ausgewählte_strecke).SubItems(6).Text = ""
         ListView2.Items(ausgewählte_strecke).SubItems(7).Text = ""
         ' Columns 6 and 7 are built in step, so the nth track name and the nth time share the same
-        ' position.
+        ' position. Every entry is comma-terminated, as all readers of both columns expect.
         Do While Not (Alle_schienen1(ausgewählte_strecke, i) = "")
             zw_string = Alle_schienen1(ausgewählte_strecke, i)
             zw_string1 = Alle_schienen_zeit(ausgewählte_strecke, i)
-            If ListView2.Items(ausgewählte_strecke).SubItems(6).Text = "" Then
-
-                ListView2.Items(ausgewählte_strecke).SubItems(6).Text = ListView2.Items(ausgewählte_strecke).SubItems(6).Text + zw_string
-                ListView2.Items(ausgewählte_strecke).SubItems(7).Text = ListView2.Items(ausgewählte_strecke).SubItems(7).Text + zw_string1
-            Else
-
-                ListView2.Items(ausgewählte_strecke).SubItems(6).Text = ListView2.Items(ausgewählte_strecke).SubItems(6).Text + "," + zw_string
-                ListView2.Items(ausgewählte_strecke).SubItems(7).Text = ListView2.Items(ausgewählte_strecke).SubItems(7).Text + "," + zw_string1
-            End If
+            ListView2.Items(ausgewählte_strecke).SubItems(6).Text = ListView2.Items(ausgewählte_strecke).SubItems(6).Text + zw_string + ","
+            ListView2.Items(ausgewählte_strecke).SubItems(7).Text = ListView2.Items(ausgewählte_strecke).SubItems(7).Text + zw_string1 + ","
             i = i + 1
         Loop
 

@@ -610,7 +610,7 @@ Partial Public Class MBS_SK
         Info4.Label1.Text = tx
         idy = 0
         p = 0
-        Dim p1, p2 As Integer
+        Dim p1, p2, p3 As Integer
         Dim ablibb, ablibbst1, ablibbst2, ablibbst3 As String
         For i = 0 To ListView2.Items.Count - 1
             Debug.Print(i)
@@ -640,20 +640,20 @@ Partial Public Class MBS_SK
                 p1 = 0
                 idx = 0
                 ablibbst2 = ""
-                p2 = 0
+                p3 = 0
                 ' Counts the comma-terminated entries passed until the cut text reaches position
                 ' p. idx - 1 is then the 0-based position of the track in the list. Example:
                 ' "A,B,X,C," with tx "X" gives p 5, three commas passed, so idx is 2.
                 While p1 < p
-                    p2 = InStr(ablibb, ",")  ' suche ob und wo
-                    If p2 > 0 Then
-                        ablibb = ablibb.Substring(p2, ablibb.Length() - p2)    ' nimm alles ab p2
-                        ablibbst2 = ablibb.Substring(0, p2 - 1)  ' nimm bis vorm p2 
+                    p3 = InStr(ablibb, ",")  ' suche ob und wo
+                    If p3 > 0 Then
+                        ablibb = ablibb.Substring(p3, ablibb.Length() - p3)    ' nimm alles ab p3
+                        ablibbst2 = ablibb.Split(","c)(0)  ' nimm bis vors nächste , (leer nach dem letzten)
                         idx = idx + 1
                     Else
                         Exit While
                     End If
-                    p1 = p1 + p2
+                    p1 = p1 + p3
                 End While
                 If idx > 0 Then
                     idx = idx - 1 'Pos in Liste idx ist gleich Anzahl
@@ -672,16 +672,16 @@ Partial Public Class MBS_SK
                 If ablibb.Length() > 1 Then
                     p1 = 0
                     ablibbst3 = ""
-                    p2 = 0
+                    p3 = 0
                     ' Column 7 is read as a comma-terminated list parallel to column 6, taking the
                     ' entry at position idx. If the list ends sooner, the last entry read is kept.
                     While ablibb.Length > 0 'Zuerst #
-                        p2 = InStr(ablibb, ",")  ' suche ob und wo
-                        If p2 = 0 Then
+                        p3 = InStr(ablibb, ",")  ' suche ob und wo
+                        If p3 = 0 Then
                             Exit While
                         End If
-                        ablibbst3 = ablibb.Substring(0, p2 - 1) 'bis vor ,
-                        ablibb = ablibb.Substring(p2, ablibb.Length() - p2) 'ab ,
+                        ablibbst3 = ablibb.Substring(0, p3 - 1) 'bis vor ,
+                        ablibb = ablibb.Substring(p3, ablibb.Length() - p3) 'ab ,
                         If p1 = idx Then
                             Exit While
                         End If

@@ -39,21 +39,26 @@ Public Class MarkTests
 
     <Fact>
     Public Sub InfoListsTheRoutesOnTheSelectedMark()
-        h.Run(Sub() h.Form.FahrSpurAnzeigen.PerformClick())
-        h.Host.SelectObjects("WMBS_SK0#1T0.5")
-        h.Run(Sub() h.Form.Button17.PerformClick())
-        Dim info4 As Info4 = CType(Harness.OpenWindow("Info4"), Info4)
-        Assert.Equal("G2", h.Run(Function() info4.Label1.Text))
-        Assert.Equal({"Nord|Lok1|100|1|0.5|0|G3"}, h.Rows(Function() info4.ListView1))
-        h.Run(Sub()
-                  info4.Close()
-                  h.Form.Button10.PerformClick()
-              End Sub)
+        ' Two routes that share tracks; Nord passes G2 twice, the second time as its last track.
+        File.WriteAllText(Clients.DataFile & "3.strecken", "Nord $ Lok1 $ 100 $ W1,1 $ Nein $ 255 $ G1,G2,G3,G5,G2, $ 0,5,10,15,20, $ " & vbCrLf &
+                          "Süd $ Lok2 $ 200 $ W4,0 $ Nein $ 0 $ G3,G5, $ 0,7, $ " & vbCrLf, Text.Encoding.Default)
+        h.Run(Sub() h.Form.Strecken_laden.PerformClick())
+        Dim info4 As Info4 = Nothing
+        Dim info = Function(mark As String)
+                       h.Host.SelectObjects(mark)
+                       h.Run(Sub() h.Form.Button17.PerformClick())
+                       info4 = CType(Harness.OpenWindow("Info4"), Info4)
+                       Return {h.Run(Function() info4.Label1.Text)}.Concat(h.Rows(Function() info4.ListView1)).ToArray()
+                   End Function
+        Assert.Equal({"G2", "Nord|Lok1|100|1|0.5|0|G3", "Nord|Lok1|100|4|2|0|"}, info("WMBS_SK0#1T0.5"))
+        Assert.Equal({"G5", "Nord|Lok1|100|3|1.5|0|G2", "Süd|Lok2|200|1|0.7|1|"}, info("WMBS_SK1#1T0.7"))
+        h.Run(Sub() info4.Close())
         h.Host.SelectObjects("Lok1")
     End Sub
 
     <Fact>
     Public Sub ColourOfTheRouteIsChosen()
+        h.Run(Sub() h.Form.ColorDialog1.Color = Color.Blue)
         h.Press(Function() h.Form.Button11)
         Dim dialog As Form = Nothing
         Harness.WaitFor(Function()

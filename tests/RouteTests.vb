@@ -178,10 +178,32 @@ Public Class RouteTests
             Thread.Sleep(300)
         Next
         h.Run(Sub() h.Form.Stoppe_Strecke.PerformClick())
-        Assert.Equal("G1,G2,G3", Route(0)(6))
-        Dim times = Route(0)(7).Split(","c).Select(Function(t) CInt(t)).ToArray()
+        Assert.Equal("G1,G2,G3,", Route(0)(6))
+        Dim times = Route(0)(7).TrimEnd(","c).Split(","c).Select(Function(t) CInt(t)).ToArray()
         Assert.Equal(0, times(0))
         Assert.True(times(1) > 0 AndAlso times(2) > times(1), Route(0)(7))
         Assert.False(h.Run(Function() h.Form.FahrSpurAufnehmen.Checked))
+
+        ' Saved and loaded into the lists as a new start has them, the run comes back whole.
+        Dim recorded = Function() h.Run(Function() Enumerable.Range(0, 4).Select(Function(i) h.Form.Alle_schienen1(0, i) & "@" & h.Form.Alle_schienen_zeit(0, i)).ToArray())
+        h.Run(Sub()
+                  h.Form.Strecken_Speichern.PerformClick()
+                  Array.Clear(h.Form.Alle_schienen1, 0, h.Form.Alle_schienen1.Length)
+                  Array.Clear(h.Form.Alle_schienen_zeit, 0, h.Form.Alle_schienen_zeit.Length)
+                  h.Form.Strecken_laden.PerformClick()
+              End Sub)
+        Dim run = {"G1@0", "G2@" & times(1), "G3@" & times(2), "@0"}
+        Assert.Equal(run, recorded())
+
+        ' A later run that is not recorded adds nothing.
+        SelectRoute(0)
+        h.Run(Sub() h.Form.Strte_Strecke.PerformClick())
+        Dim handled = h.Commands("271;").Count
+        h.Host.SendEvent("150;Lok1;G4")
+        h.Host.SendEvent("40;Cam2")
+        Harness.WaitFor(Function() h.Commands("271;").Count > handled, "the events handled")
+        h.Run(Sub() h.Form.Stoppe_Strecke.PerformClick())
+        Assert.Equal(run, recorded())
+        Assert.Equal("G1,G2,G3,", Route(0)(6))
     End Sub
 End Class
