@@ -501,8 +501,8 @@ Partial Public Class MBS_SK
         setze_alle_schienen()
         Send_Command("134;{C1040AD7-0E8B-493F-B7C7-AEAA19A41855};Beschriftung")
         besc_farbe = CInt(ListView2.Items(ausgewählte_strecke).SubItems(5).Text)
-        ' The colour is stored as signed ARGB decimal text (see Button11). Hex gives its
-        ' two's-complement form, so opaque red -65536 becomes "FFFF0000".
+        ' The colour is stored as Win32 colour decimal text (see Button11). Hex gives its
+        ' hexadecimal form, so pure red 255 becomes "FF".
         besc_farbe1 = Hex(besc_farbe)
         Send_Command("502;Beschriftung;" + CStr(ausgewählte_strecke) + ";Verdana;" + besc_farbe1 + ";1;2;0;")
         Send_Command("137;Beschriftung;WMBS_SK" + CStr(ausgewählte_strecke))
@@ -607,9 +607,9 @@ Partial Public Class MBS_SK
         If Not (ColorDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then Exit Sub
         ListView2.Items(ausgewählte_strecke).SubItems(0).ForeColor = ColorDialog1.Color
         ListView2.Items(ausgewählte_strecke).SubItems(5).ForeColor = ColorDialog1.Color
-        ' ToArgb is negative for any opaque colour, e.g. pure red is -65536. fahrspur_zeigen reads
-        ' this column back with CInt.
-        beschru_far = ColorDialog1.Color.ToArgb
+        ' Stored as a Win32 colour number (red in the low byte, blue in the third), as every reader
+        ' of this column takes it, e.g. pure red is 255. fahrspur_zeigen reads it back with CInt.
+        beschru_far = ColorTranslator.ToWin32(ColorDialog1.Color)
         ListView2.Items(ausgewählte_strecke).SubItems(5).Text = CStr(beschru_far)
     End Sub
 

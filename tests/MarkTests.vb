@@ -66,7 +66,12 @@ Public Class MarkTests
                             Return dialog IsNot Nothing
                         End Function, "the colour dialog")
         Harness.PressOK(dialog)
-        Harness.WaitFor(Function() h.Rows(Function() h.Form.ListView2)(0).Split("|"c)(5) = CStr(Color.Black.ToArgb()), "the colour stored")
+        Harness.WaitFor(Function() h.Rows(Function() h.Form.ListView2)(0).Split("|"c)(5) <> "255", "the colour stored")
+        h.Run(Sub()
+                  h.Form.Strecken_Speichern.PerformClick()
+                  h.Form.Strecken_laden.PerformClick()
+              End Sub)
+        Assert.Equal(Color.Blue.ToArgb(), h.Run(Function() h.Form.ListView2.Items(0).ForeColor.ToArgb()))
     End Sub
 
     <Fact>
