@@ -71,7 +71,7 @@ Public Class SettingsTests
             h.Host.Start()
             Harness.Answer(6)
             Harness.WaitFor(Function() h.Run(Function() second.Visible), "the second window")
-            Assert.Equal(4, h.Run(Function() second.ListView1.Items.Count))
+            Harness.WaitFor(Function() h.Run(Function() second.ListView1.Items.Count) = 4, "the four turnouts")
             h.Run(Sub() second.Close())
         Finally
             Restore(dataFile)
