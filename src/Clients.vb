@@ -65,11 +65,11 @@ Module Clients
             Return False
         End Try
 
+        Clients_End = False
         EventThread = New Threading.Thread(AddressOf GetEvent)
         EventThread.IsBackground = True
         EventThread.Start()
 
-        Clients_End = False
         Return True
     End Function
     Public Function Disconnect() As Boolean            'Client Verbindung beenden
@@ -94,8 +94,9 @@ Module Clients
         Return True
     End Function
     ''' <summary>
-    ''' Runs on the background thread, so EventDelegat is also called on that thread. Any read error
-    ''' ends the loop after one message box.
+    ''' Runs on the background thread, so EventDelegat is also called on that thread. The loop ends
+    ''' when the host closes the link, or on a read error, with one message box unless Disconnect
+    ''' closed the link.
     ''' </summary>
     Public Sub GetEvent()
         Dim ht As IntPtr = MBS_SK.Handle
@@ -103,10 +104,10 @@ Module Clients
         Try
             While Not Clients_End
                 EText = E_Read.ReadLine()
-                If Not IsNothing(EText) Then EventDelegat(EText)
+                If Not IsNothing(EText) Then EventDelegat(EText) Else Exit While
             End While
         Catch ex As Exception
-            MessageBox.Show(ex.Message, LG("Verbindungsfehler Event"))
+            If Not Clients_End Then MessageBox.Show(ex.Message, LG("Verbindungsfehler Event"))
         End Try
 
     End Sub
@@ -125,9 +126,9 @@ Module Clients
             C_Parameter = {LG("Gruppen Kommandos verwenden!")}.ToList
             Return ResultCode = "1"
         End If
-        C_Write.WriteLine(Command)
-        C_Write.Flush()
         Try
+            C_Write.WriteLine(Command)
+            C_Write.Flush()
             ' The first field is the error code. It is removed only when more fields follow, so
             ' "1;a;b" leaves {"a","b"}, while "1" alone stays in C_Parameter. ResultLength counts
             ' the code too.
@@ -135,6 +136,7 @@ Module Clients
             Dim ErrorCode As String = C_Parameter.Item(0)
             ResultLength = C_Parameter.Count
             If ResultLength > 1 Then C_Parameter.RemoveAt(0)
+            ResultCode = ErrorCode
             Return ErrorCode = "1"
         Catch ex As Exception
             CE_Error = ex

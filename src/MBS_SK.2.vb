@@ -305,7 +305,7 @@ Partial Public Class MBS_SK
             a = reader.ReadLine()
             If a <> "" Then Me.Width = CInt(a)
             a = reader.ReadLine()
-            If a <> "" Then f_transparenz = CDbl(a)
+            If a <> "" Then f_transparenz = Val(a)
             a = reader.ReadLine()
             If a <> "" Then autoscrollx = CInt(a)
             a = reader.ReadLine()
@@ -748,7 +748,7 @@ Partial Public Class MBS_SK
 
                     i2 = i2 + 1
                     pos2 = pos3
-                    pos3 = InStr(pos3 + 3, s1, ",")
+                    pos3 = InStr(pos3 + 1, s1, ",")
                     If pos3 = 0 Then
                         pos4 = -1
                     Else

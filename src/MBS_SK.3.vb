@@ -40,7 +40,7 @@ Partial Public Class MBS_SK
                     If DeutschToolStripMenuItem.Checked = True Then
                         Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2) & " km/h"
                     Else
-                        Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 * 1.609344) & " mph"
+                        Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 / 1.609344) & " mph"
                     End If
                 Next
             End If
@@ -388,7 +388,7 @@ Partial Public Class MBS_SK
                 If DeutschToolStripMenuItem.Checked = True Then
                     Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2) & " km/h"
                 Else
-                    Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 * 1.609344) & " mph"
+                    Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 / 1.609344) & " mph"
                 End If
             Next
         End If
@@ -409,7 +409,7 @@ Partial Public Class MBS_SK
         If DeutschToolStripMenuItem.Checked = True Then
             Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2) & " km/h"
         Else
-            Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 * 1.609344) & " mph"
+            Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2 / 1.609344) & " mph"
         End If
     End Sub
 
@@ -462,6 +462,7 @@ Partial Public Class MBS_SK
         index = ListView2.SelectedIndices.Count
         If index > 0 Then
             ListView2.SelectedItems(0).Remove()
+            ausgewählte_strecke = 0
         Else
         End If
     End Sub
@@ -479,7 +480,7 @@ Partial Public Class MBS_SK
                 neuename = InputBox(LG(" Name der Strecke eingeben "), LG("Name der neuen Strecke"), ListView2.Items(ausgewählte_strecke).SubItems(0).Text)
             End If
             If neuename <> "" Then
-                ListView2.SelectedItems(0).Text = neuename
+                ListView2.Items(ausgewählte_strecke).Text = neuename
             End If
         End If
     End Sub
@@ -554,7 +555,7 @@ Partial Public Class MBS_SK
         If DeutschToolStripMenuItem.Checked = True Then
             Label12.Text = CInt(lok_startgeschwindigkeit) & " mm/s " & Int(lok_startgeschwindigkeit / 3.2) & " km/h"
         Else
-            Label12.Text = CInt(lok_startgeschwindigkeit) & " mm/s " & Int(lok_startgeschwindigkeit / 3.2 * 1.609344) & " mph"
+            Label12.Text = CInt(lok_startgeschwindigkeit) & " mm/s " & Int(lok_startgeschwindigkeit / 3.2 / 1.609344) & " mph"
         End If
         Label13.Text = ""
     End Sub

@@ -187,7 +187,7 @@ Partial Public Class MBS_SK
             ' Example: fahrstufe 100 shows "100 mm/s 31 km/h", because Int truncates 31.25.
             Label12.Text = CStr(CInt(fahrstufe)) + " mm/s " + CStr(Int(fahrstufe / 3.2)) + " km/h"
         Else
-            Label12.Text = CStr(CInt(fahrstufe)) + " mm/s " + CStr(Int(fahrstufe / 3.2 * 1.609344)) + " mph"
+            Label12.Text = CStr(CInt(fahrstufe)) + " mm/s " + CStr(Int(fahrstufe / 3.2 / 1.609344)) + " mph"
         End If
     End Sub
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
@@ -244,7 +244,7 @@ Partial Public Class MBS_SK
         If DeutschToolStripMenuItem.Checked Then
             Label12.Text = CStr(CInt(tastaturlok_tempo)) + " mm/s " + CStr(Int(tastaturlok_tempo / 3.2)) + " km/h"
         Else
-            Label12.Text = CStr(CInt(tastaturlok_tempo)) + " mm/s " + CStr(Int(tastaturlok_tempo / 3.2 * 1.609344)) + " mph"
+            Label12.Text = CStr(CInt(tastaturlok_tempo)) + " mm/s " + CStr(Int(tastaturlok_tempo / 3.2 / 1.609344)) + " mph"
         End If
     End Sub
 
@@ -475,9 +475,8 @@ Partial Public Class MBS_SK
             Alle_schienen1(ausgewählte_strecke, az) = akt_sc1
             az = az + 1
             st_pos = akt_anz
-            ' The search restarts at the third character after the last comma found. Commas in the
-            ' first two characters of an entry are not found.
-            akt_anz = InStr(akt_anz + 3, st_alle_schien, ",")
+            ' The search restarts just after the last comma found.
+            akt_anz = InStr(akt_anz + 1, st_alle_schien, ",")
             If akt_anz = 0 Then
                 lstr = -1
             Else

@@ -102,7 +102,7 @@ Partial Public Class MBS_SK
                         ' "750 mm/s 234 km/h".
                         Label12.Text = CInt(xintstring) & " mm/s " & Int((xintstring / 3.2)) & " km/h"
                     Else
-                        Label12.Text = CInt(xintstring) & " mm/s " & Int((xintstring / 3.2) * 1.609344) & " mph"
+                        Label12.Text = CInt(xintstring) & " mm/s " & Int((xintstring / 3.2) / 1.609344) & " mph"
                     End If
 
                 Next

@@ -139,21 +139,11 @@ Public Class Harness
         End SyncLock
     End Function
 
-    ''' <summary>
-    ''' Disconnects through the menu. Closing the event link can make the event thread show its
-    ''' connection error box, which is then confirmed as a person would.
-    ''' </summary>
+    ''' <summary>Disconnects through the menu, which shows no connection error box.</summary>
     Public Sub Disconnect()
         Run(Sub() Form.MSIDisconnect.PerformClick())
-        Dim until As Date = Now.AddSeconds(3)
-        Do While Now < until
-            Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-            If box IsNot Nothing Then
-                box.Invoke(New Action(AddressOf box.Close))
-                Exit Do
-            End If
-            Thread.Sleep(50)
-        Loop
+        Thread.Sleep(500)
+        Assert.DoesNotContain("MessageBoxForm", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

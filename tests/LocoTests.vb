@@ -45,6 +45,41 @@ Public Class LocoTests
     End Sub
 
     <Fact>
+    Public Sub EnglishShowsTheSpeedInMph()
+        Dim joystick As String = Path.Combine(h.DataDir, "joystick.txt")
+        File.WriteAllText(joystick, "35685 30000 0")
+        Environment.SetEnvironmentVariable("VELSADEX_JOYSTICK", joystick)
+        Try
+            h.Run(Sub()
+                      h.Form.EnglischToolStripMenuItem.PerformClick()
+                      h.Form.LokAuswahl.SelectedIndex = 0
+                  End Sub)
+            h.Host.Execute("371;Lok1;1;200")
+            Harness.WaitFor(Function() h.Run(Function() h.Form.Label12.Text) = "200 mm/s 38 mph", "the speed read from the host")
+            Dim byKey = h.Run(Function()
+                                  h.Form.CheckBox2.Checked = True
+                                  GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Form, {New KeyEventArgs(Keys.Right)})
+                                  Return h.Form.Label12.Text
+                              End Function)
+            Dim speed As Integer = CInt(h.Host.Locos("Lok1"))
+            Assert.Equal(speed & " mm/s " & Int(speed / 3.2 / 1.609344) & " mph", byKey)
+            h.Run(Sub()
+                      h.Form.CheckBox2.Checked = False
+                      h.Form.CheckBox1.Checked = True
+                  End Sub)
+            Harness.WaitFor(Function() h.Host.Locos("Lok1").StartsWith("99.99"), "the joypad's speed")
+            Assert.Equal("100 mm/s 19 mph", h.Run(Function() h.Form.Label12.Text))
+        Finally
+            h.Run(Sub()
+                      h.Form.CheckBox1.Checked = False
+                      h.Form.CheckBox2.Checked = False
+                      h.Form.DeutschToolStripMenuItem.PerformClick()
+                  End Sub)
+            h.Host.Execute("371;Lok1;1;0")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub JoypadDrivesTheLocoAndSwitchesTheNextTurnout()
         Dim joystick As String = Path.Combine(h.DataDir, "joystick.txt")
         File.WriteAllText(joystick, "35685 1000 0")

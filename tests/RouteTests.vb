@@ -53,9 +53,12 @@ Public Class RouteTests
         Harness.Type("West")
         Harness.WaitFor(Function() Route(1)(0) = "West", "the new name")
         h.Run(Sub() h.Form.Strecken_Speichern.PerformClick())
-        SelectRoute(0)
         h.Run(Sub() h.Form.Strecken_Löschen.PerformClick())
-        Assert.Equal({"West"}, h.Rows(Function() h.Form.ListView2).Select(Function(r) r.Split("|"c)(0)))
+        Assert.Equal({"Nord"}, h.Rows(Function() h.Form.ListView2).Select(Function(r) r.Split("|"c)(0)))
+        ' No row is selected after the deletion; the route kept for editing is then the first.
+        h.Press(Function() h.Form.Strecken_Edit)
+        Harness.Type("Ost")
+        Harness.WaitFor(Function() Route(0)(0) = "Ost", "the first route renamed")
         h.Run(Sub() h.Form.Strecken_laden.PerformClick())
         Assert.Equal({"Nord", "West"}, h.Rows(Function() h.Form.ListView2).Select(Function(r) r.Split("|"c)(0)))
 

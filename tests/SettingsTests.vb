@@ -37,12 +37,12 @@ Public Class SettingsTests
         Dim dir As String = Path.Combine(h.DataDir, "settings")
         Directory.CreateDirectory(dir)
         Dim settings As String = Path.Combine(dir, Path.GetFileName(dataFile))
-        File.WriteAllLines(settings, {"150", "160", "0", "False", "False", "True", "400", "600", "1", "0", "0", "True", "False"})
+        File.WriteAllLines(settings, {"150", "160", "0", "False", "False", "True", "400", "600", "0.85", "0", "0", "True", "False"})
         Try
             Dim second As MBS_SK = StartSecond(dir)
             Harness.WaitFor(Function() h.Run(Function() second.Visible), "the second window")
-            Dim seen = h.Run(Function() String.Join(";", second.Location.X, second.Location.Y, second.Text, second.MSIConnect.Visible, second.Timer3.Enabled, second.FensterVorMBSToolStripMenuItem.Checked, second.Timer1.Enabled))
-            Assert.Equal("150;160;Turnout and route control;True;False;True;True", seen)
+            Dim seen = h.Run(Function() String.Join(";", second.Location.X, second.Location.Y, second.Text, second.MSIConnect.Visible, second.Timer3.Enabled, second.FensterVorMBSToolStripMenuItem.Checked, second.Timer1.Enabled, second.ToolStripComboBox1.Text))
+            Assert.Equal("150;160;Turnout and route control;True;False;True;True;85%", seen)
             h.Run(Sub()
                       second.Location = New Point(210, 220)
                       second.DeutschToolStripMenuItem.PerformClick()
@@ -61,6 +61,20 @@ Public Class SettingsTests
         Dim dataFile As String = Clients.DataFile
         Dim dir As String = Path.Combine(h.DataDir, "retry")
         Directory.CreateDirectory(dir)
+        ' The host quits while the program is connected: the event thread ends with its link, and
+        ' the next tick asks to retry until the host is back.
+        Dim events = CType(GetType(Clients).GetField("EventThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Thread)
+        h.Host.Stop()
+        Harness.WaitFor(Function() Not events.IsAlive, "the event thread to end")
+        Harness.OpenWindow("msgbox2")
+        h.Host.Start()
+        Assert.EndsWith("Modellbahnstudio gestartet?", Harness.Answer(6))
+        Harness.WaitFor(Function() h.Run(Function() h.Form.Timer5.Enabled), "the program to connect again")
+        h.Host.SendEvent("40;Cam2")
+        Harness.WaitFor(Function() h.Host.Camera = "Cam2", "an event on the new link")
+        h.Host.SendEvent("40;Cam1")
+        Harness.WaitFor(Function() h.Host.Camera = "Cam1", "Cam1 again")
+
         h.Disconnect()
         h.Host.Stop()
         Try

@@ -11,6 +11,7 @@ Imports System.Threading
 Public Class Host
     Private ReadOnly commandListener, eventListener As TcpListener
     Private ReadOnly eventWriters As New List(Of StreamWriter)
+    Private ReadOnly commandClients As New List(Of TcpClient)
     Private ReadOnly gate As New Object
     Private ReadOnly inv As CultureInfo = CultureInfo.InvariantCulture
 
@@ -54,6 +55,7 @@ Public Class Host
         Background(Sub() AcceptLoop(eventListener, AddressOf AddEventClient))
     End Sub
 
+    ''' <summary>As the simulator quits: no new links, and the open ones are closed.</summary>
     Public Sub [Stop]()
         commandListener.Stop()
         eventListener.Stop()
@@ -62,6 +64,10 @@ Public Class Host
                 Try : w.Dispose() : Catch : End Try
             Next
             eventWriters.Clear()
+            For Each c As TcpClient In commandClients
+                Try : c.Client.Shutdown(SocketShutdown.Both) : Catch : End Try
+            Next
+            commandClients.Clear()
         End SyncLock
     End Sub
 
@@ -111,6 +117,9 @@ Public Class Host
     End Sub
 
     Private Sub ServeCommands(client As TcpClient)
+        SyncLock gate
+            commandClients.Add(client)
+        End SyncLock
         Using reader As New StreamReader(client.GetStream()), writer As New StreamWriter(client.GetStream())
             Dim group As List(Of String) = Nothing
             Try
