@@ -7,6 +7,18 @@ Public Class LocoTests
         h = harness
     End Sub
 
+    ''' <summary>A key press as the form receives it; call on the UI thread.</summary>
+    Private Sub KeyDown(key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Form, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Points the joypad stand-in at a file holding "x y z".</summary>
+    Private Sub UseJoystick(position As String)
+        Dim joystick As String = Path.Combine(h.DataDir, "joystick.txt")
+        File.WriteAllText(joystick, position)
+        Environment.SetEnvironmentVariable("VELSADEX_JOYSTICK", joystick)
+    End Sub
+
     <Fact>
     Public Sub LocoIsChosenAndDrivenBySliderAndStop()
         h.Host.Execute("371;Lok2;1;120")
@@ -28,7 +40,7 @@ Public Class LocoTests
 
     <Fact>
     Public Sub ArrowKeysChangeTheSpeedOfTheChosenLoco()
-        Dim press = Sub(key As Keys) h.Run(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Form, {New KeyEventArgs(key)}))
+        Dim press = Sub(key As Keys) h.Run(Sub() KeyDown(key))
         h.Run(Sub()
                   h.Form.LokAuswahl.SelectedIndex = 0
                   h.Form.CheckBox2.Checked = True
@@ -46,9 +58,7 @@ Public Class LocoTests
 
     <Fact>
     Public Sub EnglishShowsTheSpeedInMph()
-        Dim joystick As String = Path.Combine(h.DataDir, "joystick.txt")
-        File.WriteAllText(joystick, "35685 30000 0")
-        Environment.SetEnvironmentVariable("VELSADEX_JOYSTICK", joystick)
+        UseJoystick("35685 30000 0")
         Try
             h.Run(Sub()
                       h.Form.EnglischToolStripMenuItem.PerformClick()
@@ -58,7 +68,7 @@ Public Class LocoTests
             Harness.WaitFor(Function() h.Run(Function() h.Form.Label12.Text) = "200 mm/s 38 mph", "the speed read from the host")
             Dim byKey = h.Run(Function()
                                   h.Form.CheckBox2.Checked = True
-                                  GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Form, {New KeyEventArgs(Keys.Right)})
+                                  KeyDown(Keys.Right)
                                   Return h.Form.Label12.Text
                               End Function)
             Dim speed As Integer = CInt(h.Host.Locos("Lok1"))
@@ -81,9 +91,7 @@ Public Class LocoTests
 
     <Fact>
     Public Sub JoypadDrivesTheLocoAndSwitchesTheNextTurnout()
-        Dim joystick As String = Path.Combine(h.DataDir, "joystick.txt")
-        File.WriteAllText(joystick, "35685 1000 0")
-        Environment.SetEnvironmentVariable("VELSADEX_JOYSTICK", joystick)
+        UseJoystick("35685 1000 0")
         h.Host.Execute("305;W2;1")
         h.Run(Sub()
                   h.Form.LokAuswahl.SelectedIndex = 0
