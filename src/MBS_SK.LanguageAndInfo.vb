@@ -1,7 +1,6 @@
 Imports System.Threading
 Imports System.Globalization
 Partial Public Class MBS_SK
-    Inherits System.Windows.Forms.Form
 
     ' 15.11.2017 changled Ressourcen in MBS_SK zu Sprache
     '            make Sprach_Dateien_Kontrolle

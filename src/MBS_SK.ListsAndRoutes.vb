@@ -1,7 +1,6 @@
 Imports System.IO
 
 Partial Public Class MBS_SK
-    Inherits System.Windows.Forms.Form
 
     Private Sub lok_kamera_einlesen()
         Dim eintrag As String

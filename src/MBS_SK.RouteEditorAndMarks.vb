@@ -2,7 +2,6 @@ Imports System.Math
 Imports System.Runtime.InteropServices
 
 Partial Public Class MBS_SK
-    Inherits System.Windows.Forms.Form
 
     Private Sub Hinzufügen_Click(sender As Object, e As EventArgs) Handles Hinzufügen.Click
         Dim a As String

@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.Globalization
 
 Partial Public Class MBS_SK
-    Inherits System.Windows.Forms.Form
 
     Dim Splash As Splash
     Dim listviewdatei2 As String
