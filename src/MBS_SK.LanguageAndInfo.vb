@@ -120,10 +120,10 @@ Partial Public Class MBS_SK
     Private Sub AlleFahrspurenLöschenToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles AlleFahrspurenLöschenToolStripMenuItem.Click
         ' lösche alle Fahspuren level "T0R__S__"
         Dim test134 As Integer
-        ' Mode 4 hides the delete button of msgbox2. Only a result of 6 deletes anything.
-        test134 = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), 4, LG("Fahrspuren löschen")) 'Levels anzeigen und wählen
+        ' vbYesNo hides the third button of msgbox2. Only Yes deletes anything.
+        test134 = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), vbYesNo, LG("Fahrspuren löschen")) 'Levels anzeigen und wählen
 
-        If test134 = 6 Then
+        If test134 = vbYes Then
             Dim s_kennung, xblbstring As String
             Dim intO, intu As Integer
             ' Holds up to 10001 names. A name must be longer than "WMBS_SK" itself, so the bare
@@ -566,23 +566,21 @@ Partial Public Class MBS_SK
         ige = ige + 2
         msgbox2.Button1.Text = aryge(ige)
     End Sub
-    Private Function msgbox1(ByVal sender As String, ByVal e As Integer, ByVal lab As String) As Integer
-        Dim blibb As Integer = 0
+    Private Function msgbox1(ByVal prompt As String, ByVal buttons As Integer, ByVal title As String) As Integer
         ' msgb_df is cleared before the modal dialog. The caller gets 0 unless msgbox2 writes a
         ' result while it is open.
         msgb_df = 0
-        msgbox2.Text = lab
-        msgbox2.Label1.Text = sender
+        msgbox2.Text = title
+        msgbox2.Label1.Text = prompt
 
-        ' Only mode 3 shows Button1 (delete); every other mode hides it.
-        If e = 3 Then ' Löschen soll nur wählbar sein
+        ' Only vbYesNoCancel shows Button1, the third choice; every other style hides it.
+        If buttons = vbYesNoCancel Then ' Löschen soll nur wählbar sein
             msgbox2.Button1.Visible = True ' delete
         Else
             msgbox2.Button1.Visible = False
         End If
         msgbox2.ShowDialog()
-        blibb = msgb_df
-        Return blibb
+        Return msgb_df
     End Function
     ''' <summary>
     ''' Fills Info4 with one row for each occurrence of the selected track's designation in column 6

@@ -143,7 +143,7 @@ Partial Public Class MBS_SK
         If index > 0 Then
             index = ListView1.SelectedItems(0).Index
             weiche = ListView1.Items(index).SubItems(0).Text()
-            antwort = msgbox1(weiche & LG(" als Rückfallweiche? "), 3, LG("Auswahl für Weiche ") & weiche)
+            antwort = msgbox1(weiche & LG(" als Rückfallweiche? "), vbYesNoCancel, LG("Auswahl für Weiche ") & weiche)
             Debug.Print(antwort & "test")
             If antwort = vbNo Then
                 ListView1.Items(index).SubItems(2).Text = LG("Nein")
@@ -235,7 +235,7 @@ Partial Public Class MBS_SK
         ListView1.Items.Clear()
         If My.Computer.FileSystem.FileExists(listviewdatei) Then
             Dim antwort As Integer
-            antwort = msgbox1(LG("Soll Datei Weichen Liste RFW gelöscht werden? "), 4, LG("Löschen"))
+            antwort = msgbox1(LG("Soll Datei Weichen Liste RFW gelöscht werden? "), vbYesNo, LG("Löschen"))
             If antwort = vbYes Then
                 My.Computer.FileSystem.DeleteFile(listviewdatei)
             End If
@@ -423,7 +423,7 @@ Partial Public Class MBS_SK
         Dim antwort As Integer
         If ListView2.Items.Count > 0 Then
             ListView2.Items(ausgewählte_strecke).SubItems(1).Text = LokAuswahl.Text
-            antwort = msgbox1(LG("Auswahl:") & vbNewLine & LG("Nein = Tempo wird von MBS gesteuert") & vbNewLine & LG("Ja = Tempo der Lok wird auf ") & lok_tempo & LG(" gesetzt."), 3, "Auswahl:")
+            antwort = msgbox1(LG("Auswahl:") & vbNewLine & LG("Nein = Tempo wird von MBS gesteuert") & vbNewLine & LG("Ja = Tempo der Lok wird auf ") & lok_tempo & LG(" gesetzt."), vbYesNoCancel, "Auswahl:")
             If antwort = vbYes Then
                 ListView2.Items(ausgewählte_strecke).SubItems(2).Text = lok_tempo
                 ListView2.Items(ausgewählte_strecke).SubItems(4).Text = LG("Nein")
@@ -488,7 +488,7 @@ Partial Public Class MBS_SK
         Dim antwort As Integer
         ListView2.Items.Clear()
         If My.Computer.FileSystem.FileExists(listviewdatei2) Then
-            antwort = msgbox1(LG("Soll Datei Streckenliste gelöschtt werden? "), 4, LG("Löschen"))
+            antwort = msgbox1(LG("Soll Datei Streckenliste gelöschtt werden? "), vbYesNo, LG("Löschen"))
             If antwort = vbYes Then
                 My.Computer.FileSystem.DeleteFile(listviewdatei2)
             End If

@@ -34,9 +34,9 @@ Partial Public Class MBS_SK
                     ' zae is the count before Add, which is the index of the new row.
                     ListView3.Items.Item(zae).SubItems.Add(b)
                 Else
-                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), 4, LG("Weiche hinzufügen"))
-                    ' Only an answer of 6 inserts; any other answer leaves the list unchanged.
-                    If ant = 6 Then
+                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
+                    ' Only Yes inserts; any other answer leaves the list unchanged.
+                    If ant = vbYes Then
                         ListView3.Items.Insert(item_pos + 1, a)
                         ListView3.Items.Item(item_pos + 1).SubItems.Add(b)
                     End If
@@ -137,9 +137,9 @@ Partial Public Class MBS_SK
         Timer5.Stop()
         Dim ant As Integer = 0
         While Connect("127.0.0.1", 31285, 31286) = False
-            ant = msgbox1(CE_Error.Message + vbCrLf + vbCrLf + LG("Modellbahnstudio muss gestartet sein.") + vbCrLf + LG("Nein beendet PlugIn.") + vbCrLf + LG("Modellbahnstudio gestartet?"), 4, LG("Verbindungsfehler"))
-            ' Any answer other than 7 retries. 7 ends the whole process through End.
-            If ant = 7 Then End
+            ant = msgbox1(CE_Error.Message + vbCrLf + vbCrLf + LG("Modellbahnstudio muss gestartet sein.") + vbCrLf + LG("Nein beendet PlugIn.") + vbCrLf + LG("Modellbahnstudio gestartet?"), vbYesNo, LG("Verbindungsfehler"))
+            ' Any answer other than No retries. No ends the whole process through End.
+            If ant = vbNo Then End
         End While
         ' Timer2 is restarted only when the joypad checkbox is set.
         joypad_aktive = CheckBox1.Checked
@@ -213,19 +213,19 @@ Partial Public Class MBS_SK
         Dim fahr_s As String
         ' No other key changes the speed, yet every key press still sends the current speed to the
         ' selected locomotive. tastaturlok_tempo has no upper or lower bound.
-        If e.KeyCode = 37 Then                ' Hier wird der Keycode (Linke Pfeiltaste) abgefragt
+        If e.KeyCode = Keys.Left Then                ' Hier wird der Keycode (Linke Pfeiltaste) abgefragt
             tastaturlok_tempo = tastaturlok_tempo - 20
         End If
 
-        If e.KeyCode = 39 Then                ' Hier wird der Keycode (Rechts Pfeiltaste) abgefragt
+        If e.KeyCode = Keys.Right Then                ' Hier wird der Keycode (Rechts Pfeiltaste) abgefragt
             tastaturlok_tempo = tastaturlok_tempo + 20
         End If
         fahr_s = LokAuswahl.Text
-        If e.KeyCode = 38 Then ' Hier wird der Keycode (Hoch Pfeiltaste) abgefragt
+        If e.KeyCode = Keys.Up Then ' Hier wird der Keycode (Hoch Pfeiltaste) abgefragt
             weiche_umst_joypad = 1
 
         Else
-            If e.KeyCode = 40 Then
+            If e.KeyCode = Keys.Down Then
                 weiche_umst_joypad = 2
             End If
         End If
@@ -393,8 +393,8 @@ Partial Public Class MBS_SK
                     ListView3.Items.Add(a)
                     ListView3.Items.Item(zae).SubItems.Add(b)
                 Else
-                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), 4, LG("Weiche hinzufügen"))
-                    If ant = 6 Then
+                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
+                    If ant = vbYes Then
                         ListView3.Items.Insert(item_pos + 1, a)
                         ListView3.Items.Item(item_pos + 1).SubItems.Add(b)
                     End If
@@ -554,11 +554,11 @@ Partial Public Class MBS_SK
     Private Sub Farhestrecke_einlesen()
         Dim ant As Integer
         If Not (ListView2.Items.Count > 0) Then
-            msgbox1(LG("Keine Strecke gewählt"), 0, LG("Mitteilung"))
+            msgbox1(LG("Keine Strecke gewählt"), vbOKOnly, LG("Mitteilung"))
             Exit Sub
         End If
-        ant = msgbox1(LG("Soll für ") + ListView2.Items(ausgewählte_strecke).Text + LG(" Fahrstrecke gelöscht und neu eingelesen werden?"), 4, LG("Fahrstrecke neu Einlesen"))
-        If ant = 6 Then
+        ant = msgbox1(LG("Soll für ") + ListView2.Items(ausgewählte_strecke).Text + LG(" Fahrstrecke gelöscht und neu eingelesen werden?"), vbYesNo, LG("Fahrstrecke neu Einlesen"))
+        If ant = vbYes Then
             fahrspureinlesem = True
             fahrnummmer = 0
             Dim i As Integer = 0
@@ -640,8 +640,8 @@ Partial Public Class MBS_SK
         ' Holds at most 10001 names.
         Dim str_e(10000) As String
         Dim index As Integer
-        ant = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), 4, LG("Fahrspuren löschen"))
-        If Not (ant = 6) Then
+        ant = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), vbYesNo, LG("Fahrspuren löschen"))
+        If Not (ant = vbYes) Then
             Exit Sub
         End If
         ' Without a route index and "#", this prefix matches the labels of every route.

@@ -136,7 +136,7 @@ Partial Public Class MBS_SK
             ' Retries until the simulator answers. Answering No ends the process at once through
             ' End, without FormClosing, so no settings are written.
             While Not Clients.Connect("127.0.0.1", 31285, 31286)
-                Dim a As Integer = msgbox1(Clients.CE_Error.Message & vbCrLf & vbCrLf & LG("Modellbahnstudio muss gestartet sein.") & vbCrLf & LG("Nein beendet PlugIn.") & vbCrLf & LG("Modellbahnstudio gestartet?"), 4, LG("Verbindungsfehler"))
+                Dim a As Integer = msgbox1(Clients.CE_Error.Message & vbCrLf & vbCrLf & LG("Modellbahnstudio muss gestartet sein.") & vbCrLf & LG("Nein beendet PlugIn.") & vbCrLf & LG("Modellbahnstudio gestartet?"), vbYesNo, LG("Verbindungsfehler"))
                 If a = DialogResult.No Then
                     End
                 End If
