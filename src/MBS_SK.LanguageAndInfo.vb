@@ -63,45 +63,45 @@ Partial Public Class MBS_SK
 
     '*****************************************KZMAP*
     Private Sub Timer5_Tick(sender As Object, e As EventArgs) Handles Timer5.Tick
-        Dim test130 As Integer
+        Dim keine_markierung As Integer
         ' Connect is tried on every tick. When it fails, warte_connect runs and nothing else
         ' happens in that tick.
         If Clients.Connect("127.0.0.1", 31285, 31286) = False Then
             Me.warte_connect()
         Else
             If form4_info4_form = True Then
-                test130 = 0
+                keine_markierung = 0
                 If Clients.Send_Command("130") Then ' alle markierte Schienen abfragen
-                    For Each xdstring As String In Clients.C_Parameter
-                        name1_selekt = xdstring
+                    For Each objektname As String In Clients.C_Parameter
+                        name1_selekt = objektname
                         If name1_selekt.Length > 8 Then
                             ' A name counts only if it is longer than 8 characters and starts with
-                            ' "WMBS_SK". Once one name fails, test130 stays 1 and no later name is
-                            ' accepted.
-                            If name1_selekt.Substring(0, 7) = "WMBS_SK" And test130 = 0 Then
+                            ' "WMBS_SK". Once one name fails, keine_markierung stays 1 and no later
+                            ' name is accepted.
+                            If name1_selekt.Substring(0, 7) = "WMBS_SK" And keine_markierung = 0 Then
                             Else
-                                test130 = 1
+                                keine_markierung = 1
                             End If
                         Else
-                            test130 = 1
+                            keine_markierung = 1
                         End If
                     Next
                 End If
             End If
             If Clients.Send_Command("370" + ";" + LokAuswahl.Text + ";1") Then
-                For Each xintstring As Double In Clients.C_Parameter
+                For Each tempo As Double In Clients.C_Parameter
                     ' Readings above 750 are capped before they reach TrackBar1.Value. The check
                     ' uses the rounded value.
-                    If CInt(xintstring) > 750 Then
-                        xintstring = 750
+                    If CInt(tempo) > 750 Then
+                        tempo = 750
                     End If
-                    TrackBar1.Value = CInt(xintstring)
+                    TrackBar1.Value = CInt(tempo)
                     If DeutschToolStripMenuItem.Checked = True Then
                         ' km/h is mm/s divided by 3.2, truncated by Int. A reading of 750 shows
                         ' "750 mm/s 234 km/h".
-                        Label12.Text = CInt(xintstring) & " mm/s " & Int((xintstring / 3.2)) & " km/h"
+                        Label12.Text = CInt(tempo) & " mm/s " & Int((tempo / 3.2)) & " km/h"
                     Else
-                        Label12.Text = CInt(xintstring) & " mm/s " & Int((xintstring / 3.2) / 1.609344) & " mph"
+                        Label12.Text = CInt(tempo) & " mm/s " & Int((tempo / 3.2) / 1.609344) & " mph"
                     End If
 
                 Next
@@ -119,65 +119,65 @@ Partial Public Class MBS_SK
     End Sub 'öffne Form 3 : Übersicht
     Private Sub AlleFahrspurenLöschenToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles AlleFahrspurenLöschenToolStripMenuItem.Click
         ' lösche alle Fahspuren level "T0R__S__"
-        Dim test134 As Integer
+        Dim ant As Integer
         ' vbYesNo hides the third button of msgbox2. Only Yes deletes anything.
-        test134 = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), vbYesNo, LG("Fahrspuren löschen")) 'Levels anzeigen und wählen
+        ant = msgbox1(LG("Sollen alle angezeigten Fahrspuren auf der Anlage gelöscht werden?"), vbYesNo, LG("Fahrspuren löschen")) 'Levels anzeigen und wählen
 
-        If test134 = vbYes Then
-            Dim s_kennung, xblbstring As String
-            Dim intO, intu As Integer
+        If ant = vbYes Then
+            Dim suchstring, w_string As String
+            Dim such_len, index As Integer
             ' Holds up to 10001 names. A name must be longer than "WMBS_SK" itself, so the bare
             ' prefix is never collected.
-            Dim ablibbst(10000) As String
-            s_kennung = "WMBS_SK"
-            intO = s_kennung.Length
-            intu = 0
+            Dim str_e(10000) As String
+            suchstring = "WMBS_SK"
+            such_len = suchstring.Length
+            index = 0
             Clients.Send_Command("500") ' abfragen ob Ausschalten unter Verhalten sinnvoll ist
-            For Each xdstring As String In Clients.C_Parameter
-                xblbstring = xdstring
-                If xblbstring.Length > intO Then
-                    Dim kenn_gefast As String = xblbstring.Substring(0, intO)
-                    If kenn_gefast = s_kennung Then
-                        ablibbst(intu) = xblbstring
-                        intu = intu + 1
+            For Each t As String In Clients.C_Parameter
+                w_string = t
+                If w_string.Length > such_len Then
+                    Dim w1_string As String = w_string.Substring(0, such_len)
+                    If w1_string = suchstring Then
+                        str_e(index) = w_string
+                        index = index + 1
                     End If
                 End If
             Next
-            intu = 0
+            index = 0
             ' The first unfilled slot ends the loop, because an unset String element is Nothing,
             ' which VB treats as equal to "". Collected names are never empty, so each is sent
             ' once as "136;<name>".
-            Do While Not (ablibbst(intu) = "")
-                Clients.Send_Command("136" + ";" + ablibbst(intu))
-                intu = intu + 1
+            Do While Not (str_e(index) = "")
+                Clients.Send_Command("136" + ";" + str_e(index))
+                index = index + 1
             Loop
         End If
 
-    End Sub 'ok löschen: erledigt alle level "T0R__S__" löschen , abgleich mit ablibbst der kommt von Clients.Send_Command("500" da mit langem Text=T"blibb aber nur zum Teil vorgesehen
+    End Sub 'ok löschen: erledigt alle level "T0R__S__" löschen , abgleich mit str_e der kommt von Clients.Send_Command("500" da mit langem Text=T"blibb aber nur zum Teil vorgesehen
     Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         ' Message ausgeben
-        Dim test130 As Integer
-        test130 = 0
+        Dim keine_markierung As Integer
+        keine_markierung = 0
         If Clients.Send_Command("130") Then ' alle markierte Schienen abfragen
-            For Each xdstring As String In Clients.C_Parameter
-                name1_selekt = xdstring
+            For Each objektname As String In Clients.C_Parameter
+                name1_selekt = objektname
                 If name1_selekt.Length > 8 Then
                     ' Same filter as in Timer5_Tick. berechne_info clears Info4 on every call, so
                     ' when several marked tracks qualify, Info4 shows the last one.
-                    If name1_selekt.Substring(0, 7) = "WMBS_SK" And test130 = 0 Then
+                    If name1_selekt.Substring(0, 7) = "WMBS_SK" And keine_markierung = 0 Then
                         berechne_info()
                     Else
-                        test130 = 1
+                        keine_markierung = 1
                     End If
                 Else
-                    test130 = 1
+                    keine_markierung = 1
                 End If
             Next
         End If
         '
-        If test130 = 1 Then
+        If keine_markierung = 1 Then
             ' Shown only when a non-matching name came back. An empty answer or a failed command
-            ' leaves test130 at 0 and shows nothing.
+            ' leaves keine_markierung at 0 and shows nothing.
             MsgBox(LG("Sie haben keine Markierung selektiert"))
         End If
     End Sub
@@ -366,22 +366,22 @@ Partial Public Class MBS_SK
         i = i + 2
         Info4.ListView1.Columns(6).Text = ary(i)
     End Sub
-    Private Function LG(ByVal te As String) As String
-        Dim blibb As String = ""
+    Private Function LG(ByVal deutsch As String) As String
+        Dim englisch As String = ""
         Dim idx As Integer = 0
 
         ' German is the key language, so German returns the text unchanged without a lookup.
-        If DeutschToolStripMenuItem.Checked = True Then Return te
+        If DeutschToolStripMenuItem.Checked = True Then Return deutsch
 
-        ' textl2zute is read as pairs: German text at even index, English at the next. The first
-        ' match wins. A text with no entry returns "", so that message appears blank in English.
-        For idx = 0 To UBound(textl2zute) Step 2
-            If te = textl2zute(idx) Then
-                blibb = textl2zute(idx + 1) ' Text in Englisch
+        ' meldungen_de_en is read as pairs: German text at even index, English at the next. The
+        ' first match wins. A text with no entry returns "", so that message appears blank in English.
+        For idx = 0 To UBound(meldungen_de_en) Step 2
+            If deutsch = meldungen_de_en(idx) Then
+                englisch = meldungen_de_en(idx + 1) ' Text in Englisch
                 Exit For
             End If
         Next
-        Return blibb
+        Return englisch
     End Function
 
     Private Sub make_labelsundboxform1()
@@ -567,9 +567,9 @@ Partial Public Class MBS_SK
         msgbox2.Button1.Text = aryge(ige)
     End Sub
     Private Function msgbox1(ByVal prompt As String, ByVal buttons As Integer, ByVal title As String) As Integer
-        ' msgb_df is cleared before the modal dialog. The caller gets 0 unless msgbox2 writes a
-        ' result while it is open.
-        msgb_df = 0
+        ' msgbox_antwort is cleared before the modal dialog. The caller gets 0 unless msgbox2 writes
+        ' a result while it is open.
+        msgbox_antwort = 0
         msgbox2.Text = title
         msgbox2.Label1.Text = prompt
 
@@ -580,7 +580,7 @@ Partial Public Class MBS_SK
             msgbox2.Button1.Visible = False
         End If
         msgbox2.ShowDialog()
-        Return msgb_df
+        Return msgbox_antwort
     End Function
     ''' <summary>
     ''' Fills Info4 with one row for each occurrence of the selected track's designation in column 6
@@ -588,32 +588,32 @@ Partial Public Class MBS_SK
     ''' Info4 unchanged.
     ''' </summary>
     Sub berechne_info()
-        Dim i, p, idx, idy, t As Integer
-        Dim ablibbst As String = name1_selekt ' 
-        If ablibbst = "" Then Exit Sub
+        Dim i, p, idx, idy, farbe As Integer
+        Dim markierung As String = name1_selekt ' 
+        If markierung = "" Then Exit Sub
         Info4.ListView1.Items.Clear()
-        i = ablibbst.Length()
+        i = markierung.Length()
         ' After the 7-character prefix the name must read digits, "#", digits, "T". For
         ' "VELSADEX2#34T..." this gives idx_x 12 and idx_y 34. InStr is 1-based and Substring is
         ' 0-based, hence the length p - 1 and Substring(p) to start after the "#". A name without
         ' "#" or a later "T" makes Substring throw.
-        ablibbst = ablibbst.Substring(7, i - 7) 'rausschneiden: T0R__S__SX##__T_R____S
-        p = InStr(ablibbst, "#")
-        Dim idx_x As Integer = CInt((ablibbst.Substring(0, p - 1)))
-        ablibbst = ablibbst.Substring(p, ablibbst.Length() - p)
-        p = InStr(ablibbst, "T")
-        Dim idx_y As Integer = CInt(ablibbst.Substring(0, p - 1))
-        Dim tx = Alle_schienen1(idx_x, idx_y) ' bezeichnung der Schiene
-        Info4.Label1.Text = tx
+        markierung = markierung.Substring(7, i - 7) 'rausschneiden: T0R__S__SX##__T_R____S
+        p = InStr(markierung, "#")
+        Dim idx_x As Integer = CInt((markierung.Substring(0, p - 1)))
+        markierung = markierung.Substring(p, markierung.Length() - p)
+        p = InStr(markierung, "T")
+        Dim idx_y As Integer = CInt(markierung.Substring(0, p - 1))
+        Dim gleis = Alle_schienen1(idx_x, idx_y) ' bezeichnung der Schiene
+        Info4.Label1.Text = gleis
         idy = 0
         p = 0
         Dim p1, p2, p3 As Integer
-        Dim ablibb, ablibbst1, ablibbst2, ablibbst3 As String
+        Dim liste, spalte6_rest, next_gleis, zeit As String
         For i = 0 To ListView2.Items.Count - 1
             Debug.Print(i)
             If p = 0 Then
-                ablibbst1 = ListView2.Items(i).SubItems(6).Text
-                p = InStr(ablibbst1, tx)
+                spalte6_rest = ListView2.Items(i).SubItems(6).Text
+                p = InStr(spalte6_rest, gleis)
                 p2 = p
             Else
                 ' On the iteration after a hit, i is stepped back to the row that had the hit. The
@@ -622,30 +622,30 @@ Partial Public Class MBS_SK
                 i = i - 1
                 ' The remainder is cut just after the first character of the previous hit. Adding
                 ' the new offset to p keeps p the 1-based position in the full column text.
-                ablibbst1 = ablibbst1.Substring(p2, ablibbst1.Length() - p2)
-                p2 = InStr(ablibbst1, tx) ' suche ob und wo
+                spalte6_rest = spalte6_rest.Substring(p2, spalte6_rest.Length() - p2)
+                p2 = InStr(spalte6_rest, gleis) ' suche ob und wo
                 Debug.Print(p2)
-                Debug.Print(ablibbst1)
+                Debug.Print(spalte6_rest)
                 If p2 > 0 Then
                     p = p + p2
                 Else
                     p = 0
                 End If
             End If
-            ablibb = ListView2.Items(i).SubItems(6).Text
+            liste = ListView2.Items(i).SubItems(6).Text
             If p > 0 Then
                 p1 = 0
                 idx = 0
-                ablibbst2 = ""
+                next_gleis = ""
                 p3 = 0
                 ' Counts the comma-terminated entries passed until the cut text reaches position
                 ' p. idx - 1 is then the 0-based position of the track in the list. Example:
-                ' "A,B,X,C," with tx "X" gives p 5, three commas passed, so idx is 2.
+                ' "A,B,X,C," with gleis "X" gives p 5, three commas passed, so idx is 2.
                 While p1 < p
-                    p3 = InStr(ablibb, ",")  ' suche ob und wo
+                    p3 = InStr(liste, ",")  ' suche ob und wo
                     If p3 > 0 Then
-                        ablibb = ablibb.Substring(p3, ablibb.Length() - p3)    ' nimm alles ab p3
-                        ablibbst2 = ablibb.Split(","c)(0)  ' nimm bis vors nächste , (leer nach dem letzten)
+                        liste = liste.Substring(p3, liste.Length() - p3)    ' nimm alles ab p3
+                        next_gleis = liste.Split(","c)(0)  ' nimm bis vors nächste , (leer nach dem letzten)
                         idx = idx + 1
                     Else
                         Exit While
@@ -665,20 +665,20 @@ Partial Public Class MBS_SK
                 Info4.ListView1.Items(idy).SubItems.Add(ListView2.Items(i).SubItems(2).Text) 'idx=2
                 Info4.ListView1.Items(idy).SubItems.Add(CStr(idx))  'idx=3
                 ' die letzte Spalte ist notwendig, sollte aber idx=?entsprechen
-                ablibb = ListView2.Items(i).SubItems(7).Text
-                If ablibb.Length() > 1 Then
+                liste = ListView2.Items(i).SubItems(7).Text
+                If liste.Length() > 1 Then
                     p1 = 0
-                    ablibbst3 = ""
+                    zeit = ""
                     p3 = 0
                     ' Column 7 is read as a comma-terminated list parallel to column 6, taking the
                     ' entry at position idx. If the list ends sooner, the last entry read is kept.
-                    While ablibb.Length > 0 'Zuerst #
-                        p3 = InStr(ablibb, ",")  ' suche ob und wo
+                    While liste.Length > 0 'Zuerst #
+                        p3 = InStr(liste, ",")  ' suche ob und wo
                         If p3 = 0 Then
                             Exit While
                         End If
-                        ablibbst3 = ablibb.Substring(0, p3 - 1) 'bis vor ,
-                        ablibb = ablibb.Substring(p3, ablibb.Length() - p3) 'ab ,
+                        zeit = liste.Substring(0, p3 - 1) 'bis vor ,
+                        liste = liste.Substring(p3, liste.Length() - p3) 'ab ,
                         If p1 = idx Then
                             Exit While
                         End If
@@ -687,15 +687,15 @@ Partial Public Class MBS_SK
                 End If
                 ' The entry is stored in tenths, so "125" shows as 12.5. CStr follows the current
                 ' culture, and both language handlers give it a "." separator.
-                ablibbst3 = CStr(CInt(ablibbst3) / 10) ' muss um eine Stelle nach links verrückt werden 
-                Info4.ListView1.Items(idy).SubItems.Add(ablibbst3)  'idx=4
+                zeit = CStr(CInt(zeit) / 10) ' muss um eine Stelle nach links verrückt werden 
+                Info4.ListView1.Items(idy).SubItems.Add(zeit)  'idx=4
                 Info4.ListView1.Items(idy).SubItems.Add(CStr(i))  'idx=5
-                Info4.ListView1.Items(idy).SubItems.Add(ablibbst2) ' idx=6
+                Info4.ListView1.Items(idy).SubItems.Add(next_gleis) ' idx=6
                 ' Wechsel Farbe
-                t = CInt(ListView2.Items(i).SubItems(5).Text)  'RGB (255, 255, 0)
+                farbe = CInt(ListView2.Items(i).SubItems(5).Text)  'RGB (255, 255, 0)
                 ' FromWin32 reads red from the low byte and blue from the third byte. 65535 is red
                 ' 255, green 255, blue 0.
-                Dim cinfoback As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(t)
+                Dim cinfoback As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(farbe)
                 Info4.ListView1.Items(idy).SubItems(0).ForeColor = cinfoback
                 idy = idy + 1
             End If

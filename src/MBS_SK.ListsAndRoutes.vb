@@ -395,15 +395,15 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
-        Dim diesel As Boolean
+        Dim p_anlage_on As Boolean
 
         lok_tempo = TrackBar1.Value
         If Send_Command("50") Then
             For Each eintrag In C_Parameter
-                diesel = eintrag
+                p_anlage_on = eintrag
             Next
         End If
-        If diesel = False Then Send_Command("51" & ";" & "True")
+        If p_anlage_on = False Then Send_Command("51" & ";" & "True")
         Send_Command("371;" & LokAuswahl.Text & ";1;" & lok_tempo)
         If DeutschToolStripMenuItem.Checked = True Then
             Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2) & " km/h"
@@ -498,7 +498,7 @@ Partial Public Class MBS_SK
     Private Sub Strte_Strecke_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Strte_Strecke.Click
         Dim startlok As String
         Dim lok_startgeschwindigkeit As Double
-        Dim diesel As Boolean
+        Dim p_anlage_on As Boolean
         Dim descrip As String
         Dim rest As String
         Dim posik1 As Integer
@@ -522,10 +522,10 @@ Partial Public Class MBS_SK
             lok_startgeschwindigkeit = ListView2.Items(ausgewählte_strecke).SubItems(2).Text
             If Send_Command("50") = True Then
                 For Each eintrag In C_Parameter
-                    diesel = eintrag
+                    p_anlage_on = eintrag
                 Next
             End If
-            If diesel = False Then Send_Command("51" & ";" & "True")
+            If p_anlage_on = False Then Send_Command("51" & ";" & "True")
             Send_Command("371;" & startlok & ";1;" & lok_startgeschwindigkeit)
         End If
         gestartete_streckenlok(ausgewählte_strecke) = startlok
@@ -609,7 +609,7 @@ Partial Public Class MBS_SK
     Private Sub Alle_strecken_Starten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Alle_strecken_Starten.Click
         Dim startlok As String
         Dim index As Integer
-        Dim diesel As Boolean
+        Dim p_anlage_on As Boolean
         Dim lok_startgeschwindigkeit As Double
         index = 0
         Dim descrip As String
@@ -633,10 +633,10 @@ Partial Public Class MBS_SK
             lok_startgeschwindigkeit = ListView2.Items(ausgewählte_strecke).SubItems(2).Text
             If Send_Command("50") = True Then
                 For Each eintrag In C_Parameter
-                    diesel = eintrag
+                    p_anlage_on = eintrag
                 Next
             End If
-            If diesel = False Then Send_Command("51" & ";" & "True")
+            If p_anlage_on = False Then Send_Command("51" & ";" & "True")
         End If
 
         For index = 0 To ListView2.Items.Count - 1

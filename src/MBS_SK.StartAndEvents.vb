@@ -7,7 +7,7 @@ Partial Public Class MBS_SK
     Dim Splash As Splash
     Dim listviewdatei2 As String
     Dim textl As String = My.Resources.form1_enDE_msgbox
-    Dim textl2zute() As String = Split(My.Resources.form1_enDE_msgbox, vbCrLf)
+    Dim meldungen_de_en() As String = Split(My.Resources.form1_enDE_msgbox, vbCrLf)
 
     Dim SetEventMain As New Clients.MBSEDelegate(AddressOf EventEvaluate)
 
@@ -64,13 +64,13 @@ Partial Public Class MBS_SK
     Dim weichbearbeit As Boolean = True
 
     Dim tastaturlok_tempo As Double = 0
-    Public msgb_df As Integer = 0
+    Public msgbox_antwort As Integer = 0
 
     Public Sub New()
         InitializeComponent()
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub MBS_SK_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Only the exact culture "German (Germany)" selects German. Every other culture, including
         ' other German regions, starts in English.
         If System.Threading.Thread.CurrentThread.CurrentCulture.EnglishName = "German (Germany)" Then
@@ -205,7 +205,7 @@ Partial Public Class MBS_SK
 
     End Sub
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MBS_SK_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim answer As Integer
         If answer = vbYes Then
             lvw_WriteData(ListView1, listviewdatei)
@@ -227,7 +227,7 @@ Partial Public Class MBS_SK
     End Sub
 
     ''' <summary>
-    ''' This sequence repeats the automatic connect in Form1_Load, so changes must be made in both
+    ''' This sequence repeats the automatic connect in MBS_SK_Load, so changes must be made in both
     ''' places.
     ''' </summary>
     Private Sub MSIConnect_Click(sender As Object, e As EventArgs) Handles MSIConnect.Click
