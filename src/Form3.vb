@@ -24,8 +24,6 @@ Public Class Form3
         einlesen_all_gleise()
         Dim color2 As Integer
 
-        Dim Spalte() As Integer = {1, 2}
-        Dim Anzeigen() As String = {"1. Wert", "2. Wert"}
         Dim I As Integer = 0
         Dim I_one As Integer = 0
         Dim x As Integer = 0
@@ -87,10 +85,10 @@ Public Class Form3
                     I_such += 1
                 Loop
                 ''wohin zeitbalken
-                Chart1.Series(sch).Points.AddXY(MBS_SK.Alle_schienen_zeit(x, I_one) / 10, CInt(I))
+                Chart1.Series(sch).Points.AddXY(MBS_SK.Alle_schienen_zeit(x, I_one) / 10, I)
 
                 ''wohin punkte setzen
-                Chart1.Series(sch + 1).Points.AddXY(MBS_SK.Alle_schienen_zeit(x, I_one) / 10, CInt(I))
+                Chart1.Series(sch + 1).Points.AddXY(MBS_SK.Alle_schienen_zeit(x, I_one) / 10, I)
                 ' Dividing by 10 turns 125 into 12.5 on the seconds axis; one point per I_one
                 ' makes Points.Item(I_one) the point just added.
                 Chart1.Series(sch).Points.Item(I_one).Label = All_gleise(I, 0)
@@ -123,7 +121,6 @@ Public Class Form3
             ' Turning the wheel backwards returns both axes to the full view.
             Chart1.ChartAreas(0).AxisX.ScaleView.ZoomReset()
             Chart1.ChartAreas(0).AxisY.ScaleView.ZoomReset()
-            Dim ss As Integer = 0
 
 
             Exit Sub
@@ -193,8 +190,6 @@ Public Class Form3
         einlesen_all_gleise()
         Dim color2 As Integer
 
-        Dim Spalte() As Integer = {1, 2}
-        Dim Anzeigen() As String = {"1. Wert", "2. Wert"}
         Dim I As Integer = 0
         Dim I_one As Integer = 0
         Dim x As Integer = 0
@@ -230,7 +225,7 @@ Public Class Form3
 
                 ' Times are rounded to whole seconds here; CInt rounds halves to even, so 12.5
                 ' becomes 12.
-                Chart1.Series(x).Points.AddXY(CInt(MBS_SK.Alle_schienen_zeit(x, I_one) / 10), CInt(I))
+                Chart1.Series(x).Points.AddXY(CInt(MBS_SK.Alle_schienen_zeit(x, I_one) / 10), I)
                 I_one += 1
             Loop
         Next

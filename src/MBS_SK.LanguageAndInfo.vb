@@ -188,7 +188,7 @@ Partial Public Class MBS_SK
         EnglischToolStripMenuItem.Checked = False
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE")
-        cAktiveRegion = CType(CultureInfo.CurrentCulture.Clone(), CultureInfo)
+        cAktiveRegion = CultureInfo.CurrentCulture.Clone()
         ' Only the decimal separator is overridden; the other German formats stay. Text converted
         ' to numbers, such as the speed readings, and numbers turned back into text then use "."
         ' in both languages. Clone gives a writable copy, so NumberFormat can be changed.
@@ -204,7 +204,7 @@ Partial Public Class MBS_SK
         DeutschToolStripMenuItem.Checked = False
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
-        cAktiveRegion = CType(CultureInfo.CurrentCulture.Clone(), CultureInfo)
+        cAktiveRegion = CultureInfo.CurrentCulture.Clone()
         cAktiveRegion.NumberFormat.NumberDecimalSeparator = "."
         Thread.CurrentThread.CurrentCulture = cAktiveRegion
         make_Sprache()

@@ -99,8 +99,6 @@ Partial Public Class MBS_SK
         Dim sArray() As String
         Dim lvwItem As ListViewItem
         Dim i As Integer
-        Dim oItems As ListView.ListViewItemCollection
-        Dim OldSubItem As String = Nothing
 
         Dim iColCount As Integer
 
@@ -114,7 +112,6 @@ Partial Public Class MBS_SK
         iColCount = lvw.Columns.Count
 
         Dim sReader As New StreamReader(sDataFile, System.Text.Encoding.Default)
-        oItems = lvw.Items
 
         Do While Not sReader.EndOfStream
 
@@ -128,7 +125,6 @@ Partial Public Class MBS_SK
                 lvwItem.SubItems.Add(sArray(i))
             Next
         Loop
-        oItems = Nothing
         sReader.Close()
 
     End Sub
@@ -364,8 +360,6 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub kameraauswahl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kameraauswahl.SelectedIndexChanged
-        Dim Zielinput As String
-        Zielinput = CStr(kameraauswahl.SelectedItem)
 
         If Send_Command("271;" & kameraauswahl.Text) = True Then
         End If
@@ -374,8 +368,6 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub LokAuswahl_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LokAuswahl.SelectedIndexChanged
-        Dim Zielinput As String
-        Zielinput = CStr(LokAuswahl.SelectedItem)
         If Send_Command("370;" & LokAuswahl.Text & ";0") = True Then
             For Each eintrag In C_Parameter
                 lok_tempo = eintrag

@@ -264,7 +264,6 @@ Partial Public Class MBS_SK
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         With ListView3
-            Dim s As Object = sender
             ' Only a single selected row is moved.
             If .SelectedItems.Count <> 1 Then
                 Exit Sub
@@ -283,12 +282,10 @@ Partial Public Class MBS_SK
                 lvi.Focused = True
             End If
 
-            s = Nothing
         End With
     End Sub
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         With ListView3
-            Dim s As Object = sender
             If .SelectedItems.Count <> 1 Then
                 Exit Sub
             End If
@@ -303,7 +300,6 @@ Partial Public Class MBS_SK
                 lvi.EnsureVisible()
                 lvi.Focused = True
             End If
-            s = Nothing
         End With
     End Sub
 

@@ -387,12 +387,9 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub fahrstrecker_einlesen(ByVal gleisname As String)
-        Dim gleisobjekt As String = "DB_Spinner"
-        Dim p(3) As Double
         If CheckBox3.Checked Then
             Send_Command("131;1;" & gleisname)
         End If
-        Dim i As Integer
     End Sub
 
     Private Sub weichen_strecken_stellen(ByVal lok As String, ByVal w_name As String)
