@@ -92,8 +92,8 @@ Partial Public Class MBS_SK
                 For Each tempo As Double In Clients.C_Parameter
                     ' Readings above 750 are capped before they reach TrackBar1.Value. The check
                     ' uses the rounded value.
-                    If CInt(tempo) > 750 Then
-                        tempo = 750
+                    If CInt(tempo) > TrackBar1.Maximum Then
+                        tempo = TrackBar1.Maximum
                     End If
                     TrackBar1.Value = CInt(tempo)
                     If DeutschToolStripMenuItem.Checked = True Then

@@ -33,8 +33,8 @@ Partial Public Class MBS_SK
             If Send_Command("370;" & LokAuswahl.Text & ";1") = True Then
                 For Each eintrag In C_Parameter
                     lok_tempo = eintrag
-                    If lok_tempo > 750 Then lok_tempo = 750
-                    If lok_tempo < -750 Then lok_tempo = -750
+                    If lok_tempo > TrackBar1.Maximum Then lok_tempo = TrackBar1.Maximum
+                    If lok_tempo < TrackBar1.Minimum Then lok_tempo = TrackBar1.Minimum
                     TrackBar1.Value = lok_tempo
                     If DeutschToolStripMenuItem.Checked = True Then
                         Label12.Text = CInt(lok_tempo) & " mm/s " & Int(lok_tempo / 3.2) & " km/h"
@@ -371,8 +371,8 @@ Partial Public Class MBS_SK
         If Send_Command("370;" & LokAuswahl.Text & ";0") = True Then
             For Each eintrag In C_Parameter
                 lok_tempo = eintrag
-                If lok_tempo > 750 Then lok_tempo = 750
-                If lok_tempo < -750 Then lok_tempo = -750
+                If lok_tempo > TrackBar1.Maximum Then lok_tempo = TrackBar1.Maximum
+                If lok_tempo < TrackBar1.Minimum Then lok_tempo = TrackBar1.Minimum
                 TrackBar1.Value = lok_tempo
                 TrackBar1.Update()
                 TrackBar1.Show()

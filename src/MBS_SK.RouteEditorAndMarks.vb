@@ -4,41 +4,41 @@ Imports System.Runtime.InteropServices
 Partial Public Class MBS_SK
 
     Private Sub Hinzufügen_Click(sender As Object, e As EventArgs) Handles Hinzufügen.Click
-        Dim a As String
-        Dim b As String
+        Dim bez As String
+        Dim st As String
         Dim ant As Integer
         Dim item_pos As Integer = 0
         Dim zae As Integer = 0
-        a = ListView1.Items(ausgewählte_weiche).Text
+        bez = ListView1.Items(ausgewählte_weiche).Text
         zae = ListView3.Items.Count
         If zae = -1 Then
             zae = 0
         End If
-        If Not a = "" Then
+        If Not bez = "" Then
             ' TopMost is dropped for the duration of the InputBox and restored afterwards, so the
             ' form keeps its on-top setting once the dialog closes.
             If TopMost Then
                 TopMost = False
-                b = InputBox(LG("Weichen_schaltzustand von ") + a + LG(" soll? "), a + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
+                st = InputBox(LG("Weichen_schaltzustand von ") + bez + LG(" soll? "), bez + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
                 TopMost = True
             Else
-                b = InputBox(LG("Weichen_schaltzustand von ") + a + LG(" soll? "), a + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
+                st = InputBox(LG("Weichen_schaltzustand von ") + bez + LG(" soll? "), bez + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
             End If
             ' Exactly one character is accepted. A cancelled InputBox returns "" and is ignored.
-            If Len(b) < 2 And (b <> "") Then
+            If Len(st) < 2 And (st <> "") Then
                 If ListView3.SelectedIndices.Count <> 0 Then item_pos = ListView3.SelectedItems(0).Index
                 ' item_pos stays 0 without a selection, and 0 means append. A selected row at
                 ' index 0 is handled the same way.
                 If item_pos = 0 Then
-                    ListView3.Items.Add(a)
+                    ListView3.Items.Add(bez)
                     ' zae is the count before Add, which is the index of the new row.
-                    ListView3.Items.Item(zae).SubItems.Add(b)
+                    ListView3.Items.Item(zae).SubItems.Add(st)
                 Else
-                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
+                    ant = msgbox1(LG("Weiche ") + bez + " " + st + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
                     ' Only Yes inserts; any other answer leaves the list unchanged.
                     If ant = vbYes Then
-                        ListView3.Items.Insert(item_pos + 1, a)
-                        ListView3.Items.Item(item_pos + 1).SubItems.Add(b)
+                        ListView3.Items.Insert(item_pos + 1, bez)
+                        ListView3.Items.Item(item_pos + 1).SubItems.Add(st)
                     End If
                 End If
             End If
@@ -362,37 +362,37 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
-        Dim a As String
-        Dim b As String
+        Dim bez As String
+        Dim st As String
         Dim ant As Integer
         Dim item_pos As Integer = 0
         Dim zae As Integer = 0
 
-        a = Button9.Text
+        bez = Button9.Text
         zae = ListView3.Items.Count
         If zae = -1 Then
             zae = 0
         End If
-        If Not a = "" Then
+        If Not bez = "" Then
             If TopMost Then
                 TopMost = False
                 ' The default state comes from ListView1 row ausgewählte_weiche, not from the name
                 ' on Button9.
-                b = InputBox(LG("Weichen_schaltzustand von ") + a + LG(" soll? "), a + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
+                st = InputBox(LG("Weichen_schaltzustand von ") + bez + LG(" soll? "), bez + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
                 TopMost = True
             Else
-                b = InputBox(LG("Weichen_schaltzustand von ") + a + LG(" soll? "), a + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
+                st = InputBox(LG("Weichen_schaltzustand von ") + bez + LG(" soll? "), bez + LG(" Schaltzustand soll "), ListView1.Items(ausgewählte_weiche).SubItems(1).Text)
             End If
-            If Len(b) < 2 And (b <> "") Then
+            If Len(st) < 2 And (st <> "") Then
                 If ListView3.SelectedIndices.Count <> 0 Then item_pos = ListView3.SelectedItems(0).Index
                 If item_pos = 0 Then
-                    ListView3.Items.Add(a)
-                    ListView3.Items.Item(zae).SubItems.Add(b)
+                    ListView3.Items.Add(bez)
+                    ListView3.Items.Item(zae).SubItems.Add(st)
                 Else
-                    ant = msgbox1(LG("Weiche ") + a + " " + b + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
+                    ant = msgbox1(LG("Weiche ") + bez + " " + st + LG(" nach ") + ListView3.Items.Item(item_pos).Text + LG(" einfügen?"), vbYesNo, LG("Weiche hinzufügen"))
                     If ant = vbYes Then
-                        ListView3.Items.Insert(item_pos + 1, a)
-                        ListView3.Items.Item(item_pos + 1).SubItems.Add(b)
+                        ListView3.Items.Insert(item_pos + 1, bez)
+                        ListView3.Items.Item(item_pos + 1).SubItems.Add(st)
                     End If
                 End If
             End If

@@ -136,8 +136,8 @@ Partial Public Class MBS_SK
             ' Retries until the simulator answers. Answering No ends the process at once through
             ' End, without FormClosing, so no settings are written.
             While Not Clients.Connect("127.0.0.1", 31285, 31286)
-                Dim a As Integer = msgbox1(Clients.CE_Error.Message & vbCrLf & vbCrLf & LG("Modellbahnstudio muss gestartet sein.") & vbCrLf & LG("Nein beendet PlugIn.") & vbCrLf & LG("Modellbahnstudio gestartet?"), vbYesNo, LG("Verbindungsfehler"))
-                If a = DialogResult.No Then
+                Dim ant As Integer = msgbox1(Clients.CE_Error.Message & vbCrLf & vbCrLf & LG("Modellbahnstudio muss gestartet sein.") & vbCrLf & LG("Nein beendet PlugIn.") & vbCrLf & LG("Modellbahnstudio gestartet?"), vbYesNo, LG("Verbindungsfehler"))
+                If ant = vbNo Then
                     End
                 End If
             End While
@@ -185,11 +185,11 @@ Partial Public Class MBS_SK
             Timer1.Enabled = False
         End If
         ' The stored values match FormWindowState: 0 Normal, 1 Minimized, 2 Maximized.
-        If formState = 0 Then
+        If formState = FormWindowState.Normal Then
             Me.WindowState = FormWindowState.Normal
-        ElseIf formState = 1 Then
+        ElseIf formState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Minimized
-        ElseIf formState = 2 Then
+        ElseIf formState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Maximized
         End If
 
@@ -318,10 +318,10 @@ Partial Public Class MBS_SK
     End Sub
 
     Private Sub WriteFile()
-        ' Only positive coordinates are stored, and only while formState is 0. Otherwise the
+        ' Only positive coordinates are stored, and only while formState is Normal. Otherwise the
         ' previously stored position is kept.
-        If Me.Location.X > 0 And formState = 0 Then posix = Me.Location.X
-        If Me.Location.Y > 0 And formState = 0 Then posiy = Me.Location.Y
+        If Me.Location.X > 0 And formState = FormWindowState.Normal Then posix = Me.Location.X
+        If Me.Location.Y > 0 And formState = FormWindowState.Normal Then posiy = Me.Location.Y
         formState = Me.WindowState
 
         ' The line order here must stay identical to ReadFile. Inserting or moving one line shifts
